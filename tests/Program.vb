@@ -1,0 +1,103 @@
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the built CoastCon.exe with mono on the X display, in a scratch working directory, and
+''' answers its windows with xdotool as a user would: a window manager (openbox) gives the windows
+''' focus, and wmctrl closes them as the title bar's close button does.
+''' </summary>
+Public Class Program
+    Implements System.IDisposable
+
+    Public ReadOnly Folder As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "coastcon-" & System.Guid.NewGuid().ToString("N"))
+    Public ReadOnly Process As System.Diagnostics.Process
+    Public ReadOnly MainWindow As String
+
+    Shared Sub New()
+        ' A second window manager on the display leaves at once; the first stays until the display ends.
+        System.Diagnostics.Process.Start("openbox")
+        System.Threading.Thread.Sleep(1000)
+    End Sub
+
+    Public Sub New()
+        System.IO.Directory.CreateDirectory(Folder)
+        Dim Start As New System.Diagnostics.ProcessStartInfo("mono", """" & System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "CoastCon.exe") & """")
+        Start.WorkingDirectory = Folder
+        Start.UseShellExecute = False
+        Process = System.Diagnostics.Process.Start(Start)
+        MainWindow = WaitFor("CoastalCon 2\.0")
+    End Sub
+
+    ''' <summary>Runs a tool and returns what it printed; fails when it takes over 30 seconds.</summary>
+    Public Shared Function Run(ByVal tool As String, ByVal ParamArray args() As String) As String
+        Dim Start As New System.Diagnostics.ProcessStartInfo(tool, String.Join(" ", System.Array.ConvertAll(args, Function(a) """" & a & """")))
+        Start.UseShellExecute = False
+        Start.RedirectStandardOutput = True
+        Dim P = System.Diagnostics.Process.Start(Start)
+        Dim Output = P.StandardOutput.ReadToEndAsync()
+        If Not P.WaitForExit(30000) Then
+            P.Kill()
+            Throw New System.TimeoutException(tool & " " & String.Join(" ", args))
+        End If
+        Return Output.Result.Trim()
+    End Function
+
+    ''' <summary>Waits for a shown window whose whole title matches the pattern, and focuses it.</summary>
+    Public Function WaitFor(ByVal title As String) As String
+        Dim Window = Run("xdotool", "search", "--sync", "--onlyvisible", "--name", "^" & title & "$").Split(CChar(vbLf))(0)
+        Run("xdotool", "windowactivate", "--sync", Window)
+        Return Window
+    End Function
+
+    ''' <summary>Whether a shown window's whole title matches the pattern.</summary>
+    Public Shared Function Shows(ByVal title As String) As Boolean
+        Return Run("xdotool", "search", "--onlyvisible", "--name", "^" & title & "$") <> ""
+    End Function
+
+    ''' <summary>Waits up to ten seconds for no shown window to match the pattern.</summary>
+    Public Shared Function Gone(ByVal title As String) As Boolean
+        For I = 1 To 40
+            If Not Shows(title) Then Return True
+            System.Threading.Thread.Sleep(250)
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Clicks the main menu (File at 20, Help at 45), then the item at that height.</summary>
+    Public Sub Menu(ByVal x As Integer, ByVal itemY As Integer)
+        Run("xdotool", "windowactivate", "--sync", MainWindow)
+        Click(MainWindow, x, 10)
+        System.Threading.Thread.Sleep(500)
+        Click(MainWindow, x + 40, itemY)
+    End Sub
+
+    Public Sub Click(ByVal window As String, ByVal x As Integer, ByVal y As Integer)
+        Run("xdotool", "mousemove", "--window", window, x.ToString(), y.ToString(), "click", "1")
+    End Sub
+
+    ''' <summary>Types the text into the window that has the focus, then presses the keys.</summary>
+    Public Sub Type(ByVal text As String, ByVal ParamArray keys() As String)
+        If text <> "" Then Run("xdotool", "type", "--delay", "20", text)
+        For Each K In keys
+            Run("xdotool", "key", K)
+        Next
+    End Sub
+
+    ''' <summary>Answers the "Do you have more files?" question with No and waits for the end.</summary>
+    Public Function NoMoreFiles() As Integer
+        WaitFor("Do you have more files\?")
+        Type("", "Tab", "Return")
+        Return Ended()
+    End Function
+
+    ''' <summary>Waits for the program to end and returns its exit code.</summary>
+    Public Function Ended() As Integer
+        Xunit.Assert.True(Process.WaitForExit(30000), "the program did not end")
+        Return Process.ExitCode
+    End Function
+
+    Public Sub Dispose() Implements System.IDisposable.Dispose
+        If Not Process.HasExited Then Process.Kill()
+        System.IO.Directory.Delete(Folder, True)
+    End Sub
+
+End Class
