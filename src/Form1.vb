@@ -174,7 +174,7 @@ goahead:
                 A(15) = "<Position>" & LatDeg & N & LongDeg & W & "</Position>"
                 A(16) = "<Icon>Square</Icon>"
                 A(17) = "<ArrivalCircleRadius>0.05 NM</ArrivalCircleRadius>"
-                A(18) = "<ShowName>true</Showname>"
+                A(18) = "<ShowName>true</ShowName>"
                 A(19) = "<RangeCircleRadius>0 NM</RangeCircleRadius>"
                 A(20) = "<NameOffset>0,8</NameOffset>"
                 A(21) = "<DescriptionOffset>0,24</DescriptionOffset>"
@@ -197,8 +197,8 @@ goahead:
                 If F1 = 2 Then A(16) = "<Icon>None</Icon>"
                 If F2 = 1 Then A(23) = "<LockPosition>true</LockPosition>"
                 If F2 = 2 Then A(23) = "<LockPosition>false</LockPosition>"
-                If F3 = 1 Then A(18) = "<ShowName>true</Showname>"
-                If F3 = 2 Then A(18) = "<ShowName>false</Showname>"
+                If F3 = 1 Then A(18) = "<ShowName>true</ShowName>"
+                If F3 = 2 Then A(18) = "<ShowName>false</ShowName>"
 
 
                 ' ID is laid out as brace, 8, dash, 4, dash, 4, dash, 4, dash, 12, brace. The hex
@@ -368,7 +368,7 @@ goahead:
                     Next
 
 
-                    PrintLine(2, "<RouteLeg created=""20090605T165321Z"" id""" & ID2 & """>")
+                    PrintLine(2, "<RouteLeg created=""20090605T165321Z"" id=""" & ID2 & """>")
                     PrintLine(2, A(8))
                     PrintLine(2, A(9))
                 Next
@@ -556,7 +556,7 @@ goahead:
                 A(6) = "<ArrivalCircleRadius>0.05 NM</ArrivalCircleRadius>"
                 ' No option in this handler changes ShowName, so Marks files always get false
                 ' here.
-                A(7) = "<ShowName>false</Showname>"
+                A(7) = "<ShowName>false</ShowName>"
                 A(8) = "<RangeCircleRadius>0 NM</RangeCircleRadius>"
                 A(9) = "<NameOffset>0,8</NameOffset>"
                 A(10) = "<DescriptionOffset>0,24</DescriptionOffset>"
@@ -880,7 +880,7 @@ goahead:
 
                 A(11) = "<Icon>Square</Icon>"
                 A(12) = "<ArrivalCircleRadius>0.05 NM</ArrivalCircleRadius>"
-                A(13) = "<ShowName>false</Showname>"
+                A(13) = "<ShowName>false</ShowName>"
                 A(14) = "<RangeCircleRadius>0 NM</RangeCircleRadius>"
                 A(15) = "<NameOffset>0,8</NameOffset>"
                 A(16) = "<DescriptionOffset>0,24</DescriptionOffset>"
@@ -900,8 +900,8 @@ goahead:
                 If F1 = 2 Then A(11) = "<Icon>None</Icon>"
                 If F2 = 1 Then A(18) = "<LockPosition>true</LockPosition>"
                 If F2 = 2 Then A(18) = "<LockPosition>false</LockPosition>"
-                If F3 = 1 Then A(13) = "<ShowName>true</Showname>"
-                If F3 = 2 Then A(13) = "<ShowName>false</Showname>"
+                If F3 = 1 Then A(13) = "<ShowName>true</ShowName>"
+                If F3 = 2 Then A(13) = "<ShowName>false</ShowName>"
 
                 For k = 2 To 9
                     Randomize()

@@ -17,7 +17,7 @@ Public Class MainWindowTests
             App.Menu(45, 30)
             App.WaitFor("Readme")
             ' The read-only text box is a window of its own whose name is its text.
-            Xunit.Assert.True(Program.Shows(".*Waypoint name, 48\.118, N, 125\.291, W.*"))
+            Xunit.Assert.NotEmpty(Program.Run("xdotool", "search", "--onlyvisible", "--name", "Waypoint name, 48\.118, N, 125\.291, W"))
             Program.Run("wmctrl", "-c", "Readme")
             Xunit.Assert.True(Program.Gone("Readme"))
         End Using

@@ -23,6 +23,8 @@ Public Class Program
         Dim Start As New System.Diagnostics.ProcessStartInfo("mono", """" & System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "CoastCon.exe") & """")
         Start.WorkingDirectory = Folder
         Start.UseShellExecute = False
+        ' Mono's file dialogs keep the last folder under HOME; each run starts from its own.
+        Start.EnvironmentVariables("HOME") = Folder
         Process = System.Diagnostics.Process.Start(Start)
         MainWindow = WaitFor("CoastalCon 2\.0")
     End Sub
@@ -41,16 +43,19 @@ Public Class Program
         Return Output.Result.Trim()
     End Function
 
-    ''' <summary>Waits for a shown window whose whole title matches the pattern, and focuses it.</summary>
+    ''' <summary>
+    ''' Waits for a shown top-level window (the controls are windows too, named by their text) whose
+    ''' whole title matches the pattern, and focuses it.
+    ''' </summary>
     Public Function WaitFor(ByVal title As String) As String
-        Dim Window = Run("xdotool", "search", "--sync", "--onlyvisible", "--name", "^" & title & "$").Split(CChar(vbLf))(0)
+        Dim Window = Run("xdotool", "search", "--sync", "--onlyvisible", "--maxdepth", "2", "--name", "^" & title & "$").Split(CChar(vbLf))(0)
         Run("xdotool", "windowactivate", "--sync", Window)
         Return Window
     End Function
 
-    ''' <summary>Whether a shown window's whole title matches the pattern.</summary>
+    ''' <summary>Whether a shown top-level window's whole title matches the pattern.</summary>
     Public Shared Function Shows(ByVal title As String) As Boolean
-        Return Run("xdotool", "search", "--onlyvisible", "--name", "^" & title & "$") <> ""
+        Return Run("xdotool", "search", "--onlyvisible", "--maxdepth", "2", "--name", "^" & title & "$") <> ""
     End Function
 
     ''' <summary>Waits up to ten seconds for no shown window to match the pattern.</summary>
@@ -81,6 +86,35 @@ Public Class Program
             Run("xdotool", "key", K)
         Next
     End Sub
+
+    ''' <summary>Writes the CSV as in.csv, runs the File menu item at that height and opens it.</summary>
+    Public Sub Open(ByVal itemY As Integer, ByVal csv As String)
+        System.IO.File.WriteAllText(System.IO.Path.Combine(Folder, "in.csv"), csv)
+        Menu(20, itemY)
+        WaitFor("Open")
+        Type(System.IO.Path.Combine(Folder, "in.csv"), "Return")
+    End Sub
+
+    ''' <summary>
+    ''' Converts the CSV with the File menu item at that height: types the name into the name
+    ''' prompt, writes out.nob, clicks the choices in the options dialog (box * 10 + setting: 2 is
+    ''' the first box's second setting, 11 the second box's first) and presses OK, answers No to
+    ''' more files, and returns out.nob parsed as XML.
+    ''' </summary>
+    Public Function Convert(ByVal itemY As Integer, ByVal csv As String, ByVal nameTitle As String, ByVal name As String, ByVal optionsTitle As String, ByVal ParamArray choices() As Integer) As System.Xml.Linq.XDocument
+        Open(itemY, csv)
+        WaitFor(nameTitle)
+        Type(name, "Return")
+        WaitFor("Save As")
+        Type(System.IO.Path.Combine(Folder, "out.nob"), "Return")
+        Dim Options = WaitFor(optionsTitle)
+        For Each Choice In choices
+            Click(Options, 30 + 95 * (Choice Mod 10 - 1), 46 + 64 * (Choice \ 10))
+        Next
+        Type("", "Return")
+        Xunit.Assert.Equal(0, NoMoreFiles())
+        Return System.Xml.Linq.XDocument.Load(System.IO.Path.Combine(Folder, "out.nob"))
+    End Function
 
     ''' <summary>Answers the "Do you have more files?" question with No and waits for the end.</summary>
     Public Function NoMoreFiles() As Integer
