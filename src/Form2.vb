@@ -1,15 +1,23 @@
 ''' <summary>
-''' Options of the Route handler: F1 the Mark icon, F2 LockPosition, F3 ShowName.
+''' Options of the Route handler: F1 the Mark icon, F2 LockPosition, F3 ShowName. Form4 asks the
+''' same for the Boundary handler, with other defaults.
 ''' </summary>
 Public Class Form2
     Inherits OptionsDialog
 
-    Dim IconSquare As System.Windows.Forms.RadioButton = AddChoice("Mark icon", "Square", "None", True)
-    Dim LockTrue As System.Windows.Forms.RadioButton = AddChoice("Lock position", "true", "false", False)
-    Dim ShowTrue As System.Windows.Forms.RadioButton = AddChoice("Show name", "true", "false", True)
+    Dim IconSquare As System.Windows.Forms.RadioButton
+    Dim LockTrue As System.Windows.Forms.RadioButton
+    Dim ShowTrue As System.Windows.Forms.RadioButton
 
     Public Sub New()
-        MyBase.New("Route options")
+        Me.New("Route options", False, True)
+    End Sub
+
+    Protected Sub New(ByVal title As String, ByVal lockPosition As Boolean, ByVal showName As Boolean)
+        MyBase.New(title)
+        IconSquare = AddChoice("Mark icon", "Square", "None", True)
+        LockTrue = AddChoice("Lock position", "true", "false", lockPosition)
+        ShowTrue = AddChoice("Show name", "true", "false", showName)
     End Sub
 
     Protected Overrides Sub SetOptions()

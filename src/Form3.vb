@@ -4,11 +4,13 @@
 Public Class Form3
     Inherits OptionsDialog
 
-    Dim LockTrue As System.Windows.Forms.RadioButton = AddChoice("Lock position", "true", "false", True)
-    Dim IconSquare As System.Windows.Forms.RadioButton = AddChoice("Mark icon", "Square", "None", True)
+    Dim LockTrue As System.Windows.Forms.RadioButton
+    Dim IconSquare As System.Windows.Forms.RadioButton
 
     Public Sub New()
         MyBase.New("Marks options")
+        LockTrue = AddChoice("Lock position", "true", "false", True)
+        IconSquare = AddChoice("Mark icon", "Square", "None", True)
     End Sub
 
     Protected Overrides Sub SetOptions()

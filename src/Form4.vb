@@ -1,21 +1,11 @@
 ''' <summary>
-''' Options of the Boundary handler: F1 the Mark icon, F2 LockPosition, F3 ShowName.
+''' Options of the Boundary handler, as in Form2: F1 the Mark icon, F2 LockPosition, F3 ShowName.
 ''' </summary>
 Public Class Form4
-    Inherits OptionsDialog
-
-    Dim IconSquare As System.Windows.Forms.RadioButton = AddChoice("Mark icon", "Square", "None", True)
-    Dim LockTrue As System.Windows.Forms.RadioButton = AddChoice("Lock position", "true", "false", True)
-    Dim ShowTrue As System.Windows.Forms.RadioButton = AddChoice("Show name", "true", "false", False)
+    Inherits Form2
 
     Public Sub New()
-        MyBase.New("Boundary options")
-    End Sub
-
-    Protected Overrides Sub SetOptions()
-        F1 = IIf(IconSquare.Checked, 1, 2)
-        F2 = IIf(LockTrue.Checked, 1, 2)
-        F3 = IIf(ShowTrue.Checked, 1, 2)
+        MyBase.New("Boundary options", True, False)
     End Sub
 
 End Class
