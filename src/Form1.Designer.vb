@@ -88,7 +88,7 @@ Partial Class Form1
         '
         'OpenFileDialog1
         '
-        Me.OpenFileDialog1.Filter = """comma seperated values (*.csv) | *.csv"""
+        Me.OpenFileDialog1.Filter = "comma seperated values (*.csv) | *.csv"
         '
         'PictureBox1
         '

@@ -62,8 +62,8 @@ Public Class Form1
         Dim C1 As MsgBoxResult
 
         Do
-            ' The designer value of Filter carries extra quotes; this assignment replaces it
-            ' before every display.
+            ' The designer sets the same Filter; this assignment sets it again before every
+            ' display.
             OpenFileDialog1.Filter = "comma seperated values (*.csv) | *.csv"
 
             If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -75,12 +75,17 @@ Public Class Form1
 
                 FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
                 ' Input reads one comma-separated field per call, so these five calls take exactly
-                ' one record: name, latitude, hemisphere, longitude, hemisphere.
-                Input(1, Number)
-                Input(1, LatDeg)
-                Input(1, N)
-                Input(1, LongDeg)
-                Input(1, W)
+                ' one record: name, latitude, hemisphere, longitude, hemisphere. A first line that they
+                ' can't read, such as a header or an empty file, leaves N empty for the message below.
+                Try
+                    Input(1, Number)
+                    Input(1, LatDeg)
+                    Input(1, N)
+                    Input(1, LongDeg)
+                    Input(1, W)
+                Catch
+                    N = ""
+                End Try
 
                 NumberText = Number
                 LatDegText = LatDeg
@@ -140,8 +145,8 @@ goahead:
 
                 SaveFileDialog1.Filter = "Nob files (*.nob | *.nob"
 
-                SaveFileDialog1.ShowDialog()
-                ' With no file name nothing is written and the run goes to cleanup.
+                If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then GoTo 9999
+                ' With Cancel or no file name nothing is written and the run goes to cleanup.
                 If SaveFileDialog1.FileName = "" Then GoTo 9999
 
                 FileOpen(2, SaveFileDialog1.FileName, OpenMode.Output)
@@ -168,7 +173,7 @@ goahead:
                 A(9) = "</RouteLeg>"
                 A(10) = "<DirectionArrows>false</DirectionArrows>"
                 A(11) = "<TotalLength>53.31 NM</TotalLength>"
-                A(12) = "<Name>" & route & "</Name>"
+                A(12) = "<Name>" & System.Security.SecurityElement.Escape(route) & "</Name>"
                 A(13) = "</Route>"
                 ' A(15) and A(22) are rebuilt for every record in the last pass.
                 A(15) = "<Position>" & LatDeg & N & LongDeg & W & "</Position>"
@@ -241,12 +246,13 @@ goahead:
 
 
                 ' In this counting pass, five Input calls consume one record, so LNI ends as the
-                ' number of records. An empty file gives LNI = 0.
+                ' number of records. An empty file gives LNI = 0, and a blank last line is not counted.
                 Dim LNI As Integer = 0
                     FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
 
                     Do Until EOF(1)
                         Input(1, Number)
+                        If EOF(1) Then Exit Do
                         Input(1, LatDeg)
                         Input(1, N)
                         Input(1, LongDeg)
@@ -364,7 +370,7 @@ goahead:
                     For k = 26 To 37
                         Randomize()
                         NewNo = Int(Rnd() * 10)
-                        Mid$(ID, k) = NewNo
+                        Mid$(ID2, k) = NewNo
                     Next
 
 
@@ -396,7 +402,7 @@ goahead:
                     ' <Position>48.118 N 125.291 W</Position>.
                     A(15) = ("<Position>" & LatDeg & " " & N & " " & LongDeg & " " & W & _
                             "</Position>")
-                    A(22) = "<Name>" & NumberText & "</Name>"
+                    A(22) = "<Name>" & System.Security.SecurityElement.Escape(NumberText) & "</Name>"
 
                     For b = 14 To 24
                         PrintLine(2, A(b))
@@ -485,11 +491,15 @@ goahead:
                 'degrees before proceeding on
 
                 FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
-                Input(1, Number)
-                Input(1, LatDeg)
-                Input(1, N)
-                Input(1, LongDeg)
-                Input(1, W)
+                Try
+                    Input(1, Number)
+                    Input(1, LatDeg)
+                    Input(1, N)
+                    Input(1, LongDeg)
+                    Input(1, W)
+                Catch
+                    N = ""
+                End Try
 
                 NumberText = Number
                 LatDegText = LatDeg
@@ -537,7 +547,7 @@ goahead:
 
                 SaveFileDialog1.Filter = "Nob files (*.nob | *.nob"
 
-                SaveFileDialog1.ShowDialog()
+                If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then GoTo 9999
                 If SaveFileDialog1.FileName = "" Then GoTo 9999
 
                 FileOpen(2, SaveFileDialog1.FileName, OpenMode.Output)
@@ -622,6 +632,7 @@ goahead:
 
                 Do Until EOF(1)
                     Input(1, Number)
+                    If EOF(1) Then Exit Do
                     Input(1, LatDeg)
                     Input(1, N)
                     Input(1, LongDeg)
@@ -740,7 +751,7 @@ goahead:
                     A(3) = "<Mark created=""20090605T165321Z"" id=""{" & Refno(c) & "}"">"
                     A(4) = ("<Position>" & LatDeg & " " & N & " " & LongDeg & " " & W & _
                             "</Position>")
-                    A(12) = "<Name>" & NumberText & "</Name>"
+                    A(12) = "<Name>" & System.Security.SecurityElement.Escape(NumberText) & "</Name>"
 
                     For b = 3 To 14
                         PrintLine(2, A(b))
@@ -802,11 +813,15 @@ goahead:
                 'degrees before proceeding on
 
                 FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
-                Input(1, Number)
-                Input(1, LatDeg)
-                Input(1, N)
-                Input(1, LongDeg)
-                Input(1, W)
+                Try
+                    Input(1, Number)
+                    Input(1, LatDeg)
+                    Input(1, N)
+                    Input(1, LongDeg)
+                    Input(1, W)
+                Catch
+                    N = ""
+                End Try
 
                 NumberText = Number
                 LatDegText = LatDeg
@@ -853,7 +868,7 @@ goahead:
 
                 SaveFileDialog1.Filter = "Nob files (*.nob | *.nob"
 
-                SaveFileDialog1.ShowDialog()
+                If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then GoTo 9999
                 If SaveFileDialog1.FileName = "" Then GoTo 9999
 
                 FileOpen(2, SaveFileDialog1.FileName, OpenMode.Output)
@@ -873,7 +888,7 @@ goahead:
                 A(5) = "{713626bb-b304-4870-9d96-e2691714999c}"
                 A(6) = "</Marks>"
                 'insert <refno>
-                A(7) = "<Name>" & route & "</Name>"
+                A(7) = "<Name>" & System.Security.SecurityElement.Escape(route) & "</Name>"
                 A(8) = "</Boundary>"
 
                 A(10) = "<Position>" & LatDeg & N & LongDeg & W & "</Position>"
@@ -939,6 +954,7 @@ goahead:
 
                 Do Until EOF(1)
                     Input(1, Number)
+                    If EOF(1) Then Exit Do
                     Input(1, LatDeg)
                     Input(1, N)
                     Input(1, LongDeg)
@@ -1067,7 +1083,7 @@ goahead:
                     A(9) = "<Mark created=""20090605T165321Z"" id=""{" & Refno(c) & "}"">"
                     A(10) = ("<Position>" & LatDeg & " " & N & " " & LongDeg & " " & W & _
                             "</Position>")
-                    A(17) = "<Name>" & NumberText & "</Name>"
+                    A(17) = "<Name>" & System.Security.SecurityElement.Escape(NumberText) & "</Name>"
 
                     For b = 9 To 19
                         PrintLine(2, A(b))

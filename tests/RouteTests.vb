@@ -1,9 +1,11 @@
 ''' <summary>
-''' File > Create a Route file, with the options chosen in Form2.
+''' File > Create a Route file, with the options chosen in Form2, and the file steps that the Marks
+''' and Boundary handlers repeat.
 ''' </summary>
 Public Class RouteTests
 
-    Friend Const Csv As String = "Buoy A, 48.118, N, 125.291, W" & vbCrLf & "Harbour, 48.2, N, 125.35, W" & vbCrLf & "Sydney, 33.5, S, 151.2, E" & vbCrLf
+    ' It ends with a blank line, as an editor often leaves one.
+    Friend Const Csv As String = "Buoy A, 48.118, N, 125.291, W" & vbCrLf & "Harbour, 48.2, N, 125.35, W" & vbCrLf & "Sydney, 33.5, S, 151.2, E" & vbCrLf & vbCrLf
 
     ''' <summary>The ids in a Marks list, one a line.</summary>
     Friend Shared Function References(ByVal list As System.Xml.Linq.XElement) As System.Collections.Generic.IEnumerable(Of String)
@@ -35,10 +37,15 @@ Public Class RouteTests
         End Using
     End Sub
 
-    <Xunit.Fact>
-    Public Sub BadHemisphereShowsTheErrorAndWritesNothing()
+    ''' <summary>A bad hemisphere, or a header line that Input can't read as a record.</summary>
+    <Xunit.Theory>
+    <Xunit.InlineData(30, "Buoy A, 48.118, X, 125.291, W")>
+    <Xunit.InlineData(30, "Name, Lat, NS, Long, EW")>
+    <Xunit.InlineData(49, "Name, Lat, NS, Long, EW")>
+    <Xunit.InlineData(68, "Name, Lat, NS, Long, EW")>
+    Public Sub BadFirstLineShowsTheErrorAndWritesNothing(ByVal itemY As Integer, ByVal firstLine As String)
         Using App As New Program
-            App.Open(30, "Buoy A, 48.118, X, 125.291, W" & vbCrLf)
+            App.Open(itemY, firstLine & vbCrLf & Csv)
             App.WaitFor("Input data ERROR")
             App.Type("", "Return")
             Xunit.Assert.Equal(0, App.NoMoreFiles())
@@ -58,6 +65,35 @@ Public Class RouteTests
             App.Type("", "BackSpace", "Return")
             Xunit.Assert.Equal(0, App.NoMoreFiles())
             Xunit.Assert.Empty(System.IO.Directory.GetFiles(App.Folder, "*.nob"))
+        End Using
+    End Sub
+
+    <Xunit.Theory>
+    <Xunit.InlineData(30, "Enter Coastal Explorer Route Name", "Route options")>
+    <Xunit.InlineData(49, "Enter Coastal Explorer Mark Names", "Marks options")>
+    <Xunit.InlineData(68, "Enter Coastal Explorer Name", "Boundary options")>
+    Public Sub CancelledSaveKeepsTheEarlierFile(ByVal itemY As Integer, ByVal nameTitle As String, ByVal optionsTitle As String)
+        Using App As New Program
+            Dim Nob = System.IO.Path.Combine(App.Folder, "out.nob")
+            App.Open(itemY, Csv)
+            App.WaitFor(nameTitle)
+            App.Type("First", "Return")
+            App.WaitFor("Save As")
+            App.Type(Nob, "Return")
+            App.WaitFor(optionsTitle)
+            App.Type("", "Return")
+            App.WaitFor("Do you have more files\?")
+            Dim Written = System.IO.File.ReadAllText(Nob)
+            ' Yes: the next file is asked for at once.
+            App.Type("", "Return")
+            App.WaitFor("Open")
+            App.Type(System.IO.Path.Combine(App.Folder, "in.csv"), "Return")
+            App.WaitFor(nameTitle)
+            App.Type("Second", "Return")
+            App.WaitFor("Save As")
+            App.Type("", "Escape")
+            Xunit.Assert.Equal(0, App.NoMoreFiles())
+            Xunit.Assert.Equal(Written, System.IO.File.ReadAllText(Nob))
         End Using
     End Sub
 
