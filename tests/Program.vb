@@ -98,10 +98,9 @@ Public Class Program
     ''' <summary>
     ''' Converts the CSV with the File menu item at that height: types the name into the name
     ''' prompt, writes out.nob, clicks the choices in the options dialog (box * 10 + setting: 2 is
-    ''' the first box's second setting, 11 the second box's first) and presses OK, answers No to
-    ''' more files, and returns out.nob parsed as XML.
+    ''' the first box's second setting, 11 the second box's first) and presses OK.
     ''' </summary>
-    Public Function Convert(ByVal itemY As Integer, ByVal csv As String, ByVal nameTitle As String, ByVal name As String, ByVal optionsTitle As String, ByVal ParamArray choices() As Integer) As System.Xml.Linq.XDocument
+    Public Sub Write(ByVal itemY As Integer, ByVal csv As String, ByVal nameTitle As String, ByVal name As String, ByVal optionsTitle As String, ByVal ParamArray choices() As Integer)
         Open(itemY, csv)
         WaitFor(nameTitle)
         Type(name, "Return")
@@ -112,6 +111,11 @@ Public Class Program
             Click(Options, 30 + 95 * (Choice Mod 10 - 1), 46 + 64 * (Choice \ 10))
         Next
         Type("", "Return")
+    End Sub
+
+    ''' <summary>Writes out.nob as Write does, answers No to more files and returns it parsed as XML.</summary>
+    Public Function Convert(ByVal itemY As Integer, ByVal csv As String, ByVal nameTitle As String, ByVal name As String, ByVal optionsTitle As String, ByVal ParamArray choices() As Integer) As System.Xml.Linq.XDocument
+        Write(itemY, csv, nameTitle, name, optionsTitle, choices)
         Xunit.Assert.Equal(0, NoMoreFiles())
         Return System.Xml.Linq.XDocument.Load(System.IO.Path.Combine(Folder, "out.nob"))
     End Function

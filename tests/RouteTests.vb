@@ -75,13 +75,7 @@ Public Class RouteTests
     Public Sub CancelledSaveKeepsTheEarlierFile(ByVal itemY As Integer, ByVal nameTitle As String, ByVal optionsTitle As String)
         Using App As New Program
             Dim Nob = System.IO.Path.Combine(App.Folder, "out.nob")
-            App.Open(itemY, Csv)
-            App.WaitFor(nameTitle)
-            App.Type("First", "Return")
-            App.WaitFor("Save As")
-            App.Type(Nob, "Return")
-            App.WaitFor(optionsTitle)
-            App.Type("", "Return")
+            App.Write(itemY, Csv, nameTitle, "First", optionsTitle)
             App.WaitFor("Do you have more files\?")
             Dim Written = System.IO.File.ReadAllText(Nob)
             ' Yes: the next file is asked for at once.
