@@ -20,15 +20,15 @@ Partial Class Form1
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem()
+        Me.MenFile = New System.Windows.Forms.MenuItem()
         Me.MenRun = New System.Windows.Forms.MenuItem()
         Me.MenMarks = New System.Windows.Forms.MenuItem()
         Me.MenBoundary = New System.Windows.Forms.MenuItem()
         Me.MenExit = New System.Windows.Forms.MenuItem()
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem()
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem()
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem()
-        Me.MenuItem7 = New System.Windows.Forms.MenuItem()
+        Me.MenHelp = New System.Windows.Forms.MenuItem()
+        Me.MenReadme = New System.Windows.Forms.MenuItem()
+        Me.MenDonation = New System.Windows.Forms.MenuItem()
+        Me.MenAbout = New System.Windows.Forms.MenuItem()
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
@@ -37,13 +37,13 @@ Partial Class Form1
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem2})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenFile, Me.MenHelp})
         '
-        'MenuItem1
+        'MenFile
         '
-        Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenRun, Me.MenMarks, Me.MenBoundary, Me.MenExit})
-        Me.MenuItem1.Text = "File"
+        Me.MenFile.Index = 0
+        Me.MenFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenRun, Me.MenMarks, Me.MenBoundary, Me.MenExit})
+        Me.MenFile.Text = "File"
         '
         'MenRun
         '
@@ -65,26 +65,26 @@ Partial Class Form1
         Me.MenExit.Index = 3
         Me.MenExit.Text = "Exit"
         '
-        'MenuItem2
+        'MenHelp
         '
-        Me.MenuItem2.Index = 1
-        Me.MenuItem2.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem5, Me.MenuItem3, Me.MenuItem7})
-        Me.MenuItem2.Text = "Help"
+        Me.MenHelp.Index = 1
+        Me.MenHelp.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenReadme, Me.MenDonation, Me.MenAbout})
+        Me.MenHelp.Text = "Help"
         '
-        'MenuItem5
+        'MenReadme
         '
-        Me.MenuItem5.Index = 0
-        Me.MenuItem5.Text = "Readme.doc"
+        Me.MenReadme.Index = 0
+        Me.MenReadme.Text = "Readme.doc"
         '
-        'MenuItem3
+        'MenDonation
         '
-        Me.MenuItem3.Index = 1
-        Me.MenuItem3.Text = "Make a donation"
+        Me.MenDonation.Index = 1
+        Me.MenDonation.Text = "Make a donation"
         '
-        'MenuItem7
+        'MenAbout
         '
-        Me.MenuItem7.Index = 2
-        Me.MenuItem7.Text = "About"
+        Me.MenAbout.Index = 2
+        Me.MenAbout.Text = "About"
         '
         'OpenFileDialog1
         '
@@ -119,17 +119,17 @@ Partial Class Form1
 
     End Sub
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenFile As System.Windows.Forms.MenuItem
+    Friend WithEvents MenHelp As System.Windows.Forms.MenuItem
+    Friend WithEvents MenReadme As System.Windows.Forms.MenuItem
+    Friend WithEvents MenAbout As System.Windows.Forms.MenuItem
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents MenRun As System.Windows.Forms.MenuItem
     Friend WithEvents MenExit As System.Windows.Forms.MenuItem
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents MenMarks As System.Windows.Forms.MenuItem
     Friend WithEvents MenBoundary As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenDonation As System.Windows.Forms.MenuItem
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
 
 End Class

@@ -45,7 +45,7 @@ Public Class Form1
     Dim route As String
     Dim marks As String
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+    Private Sub MenFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenFile.Click
 
     End Sub
 
@@ -55,7 +55,7 @@ Public Class Form1
     ''' blocks. The output is one Route with a reference and a leg per record, followed by one Mark
     ''' per record.
     ''' </summary>
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenRun.Click
+    Private Sub MenRun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenRun.Click
 
         Dim Form2 As Form2
         Dim ans As MsgBoxResult
@@ -453,7 +453,7 @@ goahead:
 
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
+    Private Sub MenAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenAbout.Click
         Dim info As String
         info = "This program was writen by John Sample (now retired)" & vbCrLf & vbCrLf & "Harbor Cooperative Example" & vbCrLf & "P.O. Box 1000" & vbCrLf & "Sampleton, CA 00000" & vbCrLf & vbCrLf & "555-0100" & vbCrLf & vbCrLf & _
         "contact@harborcoop.example" & vbCrLf & vbCrLf & _
@@ -463,7 +463,7 @@ goahead:
 
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub MenReadme_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenReadme.Click
         Dim Help As Readme
         Help = New Readme
         Help.ShowDialog()
@@ -474,7 +474,7 @@ goahead:
     ''' Marks conversion follows the same steps as the Route handler. Each record is written as a
     ''' stand-alone Mark, and the document has no container element or reference list.
     ''' </summary>
-    Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenMarks.Click
+    Private Sub MenMarks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenMarks.Click
 
         Dim ans As MsgBoxResult
         Dim Form3 As Form3
@@ -779,7 +779,7 @@ goahead:
         End
     End Sub
 
-    Private Sub MenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub MenDonation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenDonation.Click
         Dim info As String
         info = "This program was writen to help commercial fishermen better comply with fishery management regulations." & vbCrLf & vbCrLf & _
         "This program is free, but if you have found the program useful, please consider making a contribution" & vbCrLf & "to the Harbor Cooperative Example" & vbCrLf & vbCrLf & _
