@@ -23,8 +23,6 @@ Public Class Form1
     ''' overwritten.
     ''' </summary>
     Dim A(26) As String
-    Dim RouteName As String
-    Dim CoastalExplorerRouteName As String
     Dim RefNoFile As String
     Dim Number As String
     Dim NumberText As String
@@ -43,7 +41,6 @@ Public Class Form1
     Dim b As Integer
     Dim z As Integer
     Dim route As String
-    Dim marks As String
 
     Private Sub MenFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenFile.Click
 
@@ -67,8 +64,6 @@ Public Class Form1
             OpenFileDialog1.Filter = "comma seperated values (*.csv) | *.csv"
 
             If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                RouteName = DialogResult
-
 
                 'check to be sure that the data needs to be converted to decimal
                 'degrees before proceeding on
@@ -458,7 +453,7 @@ goahead:
         info = "This program was writen by John Sample (now retired)" & vbCrLf & vbCrLf & "Harbor Cooperative Example" & vbCrLf & "P.O. Box 1000" & vbCrLf & "Sampleton, CA 00000" & vbCrLf & vbCrLf & "555-0100" & vbCrLf & vbCrLf & _
         "contact@harborcoop.example" & vbCrLf & vbCrLf & _
         "Version 2.0"
-        Dim button As MsgBoxResult = MsgBox(info, MsgBoxStyle.Information, _
+        MsgBox(info, MsgBoxStyle.Information, _
                 "About CoastalCon")
 
     End Sub
@@ -484,8 +479,6 @@ goahead:
             OpenFileDialog1.Filter = "comma seperated values (*.csv) | *.csv"
 
             If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                RouteName = DialogResult
-
 
                 'check to be sure that the data needs to be converted to decimal
                 'degrees before proceeding on
@@ -786,7 +779,7 @@ goahead:
         "Remember that 'time is money' so if this program saved you time, it also saved you money.  Please share some of what you saved" & vbCrLf & vbCrLf & _
         "Harbor Cooperative Example" & vbCrLf & "P.O. Box 2000" & vbCrLf & "Sampleton, CA 00001"
 
-        Dim button As MsgBoxResult = MsgBox(info, MsgBoxStyle.Information, _
+        MsgBox(info, MsgBoxStyle.Information, _
                 "Please make a donation")
 
     End Sub
@@ -806,8 +799,6 @@ goahead:
             OpenFileDialog1.Filter = "comma seperated values (*.csv) | *.csv"
 
             If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                RouteName = DialogResult
-
 
                 'check to be sure that the data needs to be converted to decimal
                 'degrees before proceeding on
